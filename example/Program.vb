@@ -47,58 +47,11 @@ Public Class ConsoleFiscalDriver : Implements IFPBaseOperations
     ' The example calls none of the members below.
 
     Public Property Password() As String Implements IFPBaseOperations.Password
-        Get
-            Throw New NotSupportedException()
-        End Get
-        Set(ByVal value As String)
-            Throw New NotSupportedException()
-        End Set
-    End Property
-
     Public Property [Operator]() As String Implements IFPBaseOperations.Operator
-        Get
-            Throw New NotSupportedException()
-        End Get
-        Set(ByVal value As String)
-            Throw New NotSupportedException()
-        End Set
-    End Property
-
     Public Property Device() As Integer Implements IFPBaseOperations.Device
-        Get
-            Throw New NotSupportedException()
-        End Get
-        Set(ByVal value As Integer)
-            Throw New NotSupportedException()
-        End Set
-    End Property
-
     Public Property ReceiptDate() As Date Implements IFPBaseOperations.ReceiptDate
-        Get
-            Throw New NotSupportedException()
-        End Get
-        Set(ByVal value As Date)
-            Throw New NotSupportedException()
-        End Set
-    End Property
-
     Public Property ReceiptID() As Integer Implements IFPBaseOperations.ReceiptID
-        Get
-            Throw New NotSupportedException()
-        End Get
-        Set(ByVal value As Integer)
-            Throw New NotSupportedException()
-        End Set
-    End Property
-
     Public Property ECRID() As String Implements IFPBaseOperations.ECRID
-        Get
-            Throw New NotSupportedException()
-        End Get
-        Set(ByVal value As String)
-            Throw New NotSupportedException()
-        End Set
-    End Property
 
     Public Property TotalsLine(ByVal Line As Integer) As String Implements IFPBaseOperations.TotalsLine
         Get
